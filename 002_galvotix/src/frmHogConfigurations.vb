@@ -37,7 +37,7 @@ Public Class frmHogConfigurations
     Private Sub frmBatteryState_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' Dropping the last folder of the all-users data path (the version folder) puts the file
         ' one level up. This path must match the one built in btnSave_Click.
-        Dim appDataLocation As String = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.Substring(0, My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.LastIndexOf("\")) & "\HogSConfigurations.xml"
+        Dim appDataLocation As String = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.Substring(0, My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.LastIndexOf(Path.DirectorySeparatorChar)) & "\HogSConfigurations.xml"
         If (File.Exists(appDataLocation)) Then ' Pass the file path and the file name to the ReadXml method.
             Me.DsHogConfigurations1.ReadXml(appDataLocation)
             ' Without this, every loaded row counts as a change, so closing would prompt and Save
@@ -125,7 +125,7 @@ Public Class frmHogConfigurations
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         If Me.DsHogConfigurations1.HasChanges Then
-            Dim appDataLocation As String = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.Substring(0, My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.LastIndexOf("\"))
+            Dim appDataLocation As String = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.Substring(0, My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.LastIndexOf(Path.DirectorySeparatorChar))
             If Not Directory.Exists(appDataLocation) Then Directory.CreateDirectory(appDataLocation)
             Me.DsHogConfigurations1.WriteXml(appDataLocation & "\HogSConfigurations.xml")
 

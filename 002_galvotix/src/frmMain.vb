@@ -28,7 +28,7 @@ Public Class frmMain
 
     End Enum
 
-    Public frmProgressIndicator As New frmProgress
+    Public frmProgressIndicator As New frmSplash
     Public theKernel As New kernel
     Public mySharedFunctions As New clsSharedFunctions
     Dim frmAdvInterface As New frmAdvancedInterface
@@ -328,6 +328,7 @@ Public Class frmMain
 
         ' The escapes are sent and the port closed only when connected. The pauses take about 4
         ' seconds.
+        If clsWake IsNot Nothing Then clsWake.StopThread()
         If comSerialPort.ConnectedTo <> 0 Then
             writeASCIIToPort(Chr(27)) 'Attempts to force disconnect
             Thread.Sleep(intGenericSleepInMilliSecs)
@@ -577,6 +578,51 @@ Public Class frmMain
 
 #Region "Wake Up DataHog"
     Public Delegate Sub DelegateDeviceAwake()
+
+    ''' <summary>
+    ''' Brings the DataHog to its main menu on a thread of its own. clsWake sees the replies through
+    ''' its own handler while it works.
+    ''' </summary>
+    Private Sub wakeUpDevice()
+        enmCurrentApplicationMode = ApplicationMode.WakeUpDevice
+        clsWake = New clsWakeUpDevice
+        clsWake.wakeUpSerialComPort = comSerialPort
+        AddHandler comSerialPort.Received, AddressOf clsWake.comSerialPort_Received
+        AddHandler clsWake.WokenUp, AddressOf clsWake_WokenUp
+        AddHandler clsWake.failedToWakeUp, AddressOf clsWake_failedToWakeUp
+        thrWakeUp = New Thread(AddressOf clsWake.wakeUpDeviceGetToMainMenu)
+        thrWakeUp.IsBackground = True
+        thrWakeUp.Start()
+    End Sub
+
+    Private Sub clsWake_WokenUp()
+        RemoveHandler comSerialPort.Received, AddressOf clsWake.comSerialPort_Received
+        deviceAwake()
+    End Sub
+
+    Private Sub clsWake_failedToWakeUp()
+        If Me.InvokeRequired Then
+            Me.Invoke(New ThreadStart(AddressOf Me.clsWake_failedToWakeUp), Nothing)
+        Else
+            RemoveHandler comSerialPort.Received, AddressOf clsWake.comSerialPort_Received
+            enmCurrentApplicationMode = ApplicationMode.Unknown
+            MsgBox("The DataHog could not be woken up. Please check the connection and try again", MsgBoxStyle.Exclamation, Application.ProductName)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The DataHog is at its main menu: the device actions become available.
+    ''' </summary>
+    Private Sub deviceAwake()
+        If Me.InvokeRequired Then
+            Me.Invoke(New DelegateDeviceAwake(AddressOf Me.deviceAwake))
+        Else
+            enmCurrentApplicationMode = ApplicationMode.MainMenuMode
+            UltraStatusBar1.Panels.Item("pnlDeviceAwake").Text = strUserMode
+            UltraStatusBar1.Panels.Item("pnlDeviceAwake").Appearance.ForeColor = Color.Green
+            Call disableOrEnableExtendedFunctionButtons(True)
+        End If
+    End Sub
     ''' <summary>
     ''' Check if the DataHog is asking you press a Key at the end of data dump
     ''' </summary>
