@@ -231,7 +231,7 @@ namespace TranslateBinaryDataToAscii
                                             // A two-digit year below 90 is put in the 2000s and
                                             // the rest in the 1900s. For example, 23 gives 2023
                                             // and 95 gives 1995.
-                                            string yr = Convert.ToString(Interaction.IIf(Conversion.Val(year) < 90, "20" + Convert.ToString(year), "19" + Convert.ToString(year)));
+                                            string yr = Convert.ToString(Interaction.IIf(Conversion.Val(year) < 90, "20" + year.ToString("00"), "19" + year.ToString("00")));
                                             datetime_str = Strings.Format(h, "#00") + ":" + Strings.Format(m, "#00") + ":" + Strings.Format(s, "#00") + " " + Strings.Format(day, "#00") + "/" + Strings.Format(mon, "#00") + "/" + yr + " ";
                                             a_data = string.Empty;
 
