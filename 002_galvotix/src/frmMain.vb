@@ -63,8 +63,10 @@ Public Class frmMain
     Public enmCurrentApplicationMode As ApplicationMode = ApplicationMode.Unknown
 
 #Region "Form State"
-    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.Closing
+    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
+        ' Application.Exit below raises this event again; that pass lets the close go on.
+        If e.CloseReason = CloseReason.ApplicationExitCall Then Exit Sub
         ' Confirm user wishes to complete
         If enmCurrentApplicationMode = ApplicationMode.AttemptingToDisconnect Then
             'The app is waiting to disconnext already. Do not close the program.
@@ -388,7 +390,7 @@ Public Class frmMain
             comSerialPort.StopBits = CType(UltraToolbarsManager1.Tools.Item("cmbStop"), Infragistics.Win.UltraWinToolbars.ComboBoxTool).Value  ' 0
             comSerialPort.Delay = intDefaultPortDelayinNillisecs
             comSerialPort.Priority = ThreadPriority.Highest
-            ' This overrides the designer setting of no software flow control.
+            ' Sending goes on as if the logger had sent XON.
             comSerialPort.SetXonXoff(True)
 
             comSerialPort.Open()
@@ -617,7 +619,8 @@ Public Class frmMain
         If Me.InvokeRequired Then
             Me.Invoke(New DelegateDeviceAwake(AddressOf Me.deviceAwake))
         Else
-            enmCurrentApplicationMode = ApplicationMode.MainMenuMode
+            ' A close in progress keeps waiting for the logging text.
+            If enmCurrentApplicationMode <> ApplicationMode.AttemptingToDisconnect Then enmCurrentApplicationMode = ApplicationMode.MainMenuMode
             UltraStatusBar1.Panels.Item("pnlDeviceAwake").Text = strUserMode
             UltraStatusBar1.Panels.Item("pnlDeviceAwake").Appearance.ForeColor = Color.Green
             Call disableOrEnableExtendedFunctionButtons(True)

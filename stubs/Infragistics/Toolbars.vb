@@ -755,7 +755,23 @@ Namespace Infragistics.Win.UltraWinToolbars
             Dim top As UltraToolbarsDockArea = mDockAreas.Find(Function(a) a.DockedPosition = DockedPosition.Top)
             If top IsNot Nothing Then
                 ShowInArea(top)
+                ' Tools keep their shortcuts when no menu item shows them (hidden tools too).
+                Dim form As Form = top.FindForm()
+                If form IsNot Nothing Then
+                    form.KeyPreview = True
+                    AddHandler form.KeyDown, AddressOf FormKeyDown
+                End If
             End If
+        End Sub
+
+        Private Sub FormKeyDown(sender As Object, e As KeyEventArgs)
+            For Each tool As ToolBase In mTools
+                If tool.SharedProps.Shortcut <> Shortcut.None AndAlso CType(tool.SharedProps.Shortcut, Keys) = e.KeyData AndAlso tool.SharedProps.Enabled AndAlso
+                    Not mRibbon.ApplicationMenu.ToolAreaLeft.NonInheritedTools.Any(Function(t) t.Key = tool.Key) Then
+                    e.SuppressKeyPress = True
+                    ToolClicked(tool, EventArgs.Empty)
+                End If
+            Next
         End Sub
 
         Private Sub LinkTools(tools As ToolsCollection)
