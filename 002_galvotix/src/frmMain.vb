@@ -618,14 +618,17 @@ Public Class frmMain
     Private Sub deviceAwake()
         If Me.InvokeRequired Then
             Me.Invoke(New DelegateDeviceAwake(AddressOf Me.deviceAwake))
-        Else
-            ' A close in progress keeps waiting for the logging text.
-            If enmCurrentApplicationMode <> ApplicationMode.AttemptingToDisconnect Then enmCurrentApplicationMode = ApplicationMode.MainMenuMode
+        ElseIf enmCurrentApplicationMode = ApplicationMode.Unknown Or enmCurrentApplicationMode = ApplicationMode.MainMenuMode _
+            Or enmCurrentApplicationMode = ApplicationMode.WakeUpDevice Then
+            ' Only these modes change here: an action or a close started since the menu was seen,
+            ' while this call waited for the UI thread, keeps its mode.
+            enmCurrentApplicationMode = ApplicationMode.MainMenuMode
             UltraStatusBar1.Panels.Item("pnlDeviceAwake").Text = strUserMode
             UltraStatusBar1.Panels.Item("pnlDeviceAwake").Appearance.ForeColor = Color.Green
             Call disableOrEnableExtendedFunctionButtons(True)
         End If
     End Sub
+
     ''' <summary>
     ''' Check if the DataHog is asking you press a Key at the end of data dump
     ''' </summary>
