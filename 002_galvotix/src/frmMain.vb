@@ -618,10 +618,10 @@ Public Class frmMain
     Private Sub deviceAwake()
         If Me.InvokeRequired Then
             Me.Invoke(New DelegateDeviceAwake(AddressOf Me.deviceAwake))
-        ElseIf enmCurrentApplicationMode = ApplicationMode.Unknown Or enmCurrentApplicationMode = ApplicationMode.MainMenuMode _
-            Or enmCurrentApplicationMode = ApplicationMode.WakeUpDevice Then
-            ' Only these modes change here: an action or a close started since the menu was seen,
-            ' while this call waited for the UI thread, keeps its mode.
+        ElseIf comSerialPort.ConnectedTo <> 0 And (enmCurrentApplicationMode = ApplicationMode.Unknown Or enmCurrentApplicationMode = ApplicationMode.MainMenuMode _
+            Or enmCurrentApplicationMode = ApplicationMode.WakeUpDevice) Then
+            ' Only these modes change here: a disconnect, an action or a close started since the menu
+            ' was seen, while this call waited for the UI thread, keeps its state.
             enmCurrentApplicationMode = ApplicationMode.MainMenuMode
             UltraStatusBar1.Panels.Item("pnlDeviceAwake").Text = strUserMode
             UltraStatusBar1.Panels.Item("pnlDeviceAwake").Appearance.ForeColor = Color.Green
@@ -899,7 +899,8 @@ Public Class frmMain
         ' thread.
         If Me.InvokeRequired Then
             Me.Invoke(New ThreadStart(AddressOf Me.deviceNotAtMainMenu), Nothing)
-        Else
+        ElseIf comSerialPort.ConnectedTo <> 0 Then
+            ' Text that waited for the UI thread during a disconnect leaves its status as it is.
 
             ' GetUpperBound gives the last index of Lines. The line checked is the one before it,
             ' and only when there are at least three lines.
