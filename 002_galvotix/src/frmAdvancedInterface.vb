@@ -52,11 +52,14 @@ Public Class frmAdvancedInterface
 #Region "Form"
 
     ''' <summary>
-    ''' Cancelling keeps the form instance and both logs so it can be shown again.
+    ''' Cancelling keeps the form instance and both logs so it can be shown again. Only the user's
+    ''' own close is cancelled, so the main window can still close.
     ''' </summary>
     Private Sub frmAdvancedInterface_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Me.Hide()
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub frmAdvancedInterface_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
