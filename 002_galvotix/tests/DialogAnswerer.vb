@@ -15,6 +15,7 @@ Friend NotInheritable Class DialogAnswerer
     Public FileName As String = ""
     ''' <summary>Called with each other form the program shows modally (the program's own dialogs).</summary>
     Public OnDialog As Action(Of Form)
+    Private ReadOnly answered As New HashSet(Of Form)
 
     Public Sub New()
         AddHandler tmrLook.Tick, AddressOf Look
@@ -25,9 +26,12 @@ Friend NotInheritable Class DialogAnswerer
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
             Select Case frm.GetType().Name
                 Case "MessageBoxForm"
-                    SyncLock Messages
-                        Messages.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
-                    End SyncLock
+                    ' A box still open at the next tick is noted once.
+                    If answered.Add(frm) Then
+                        SyncLock Messages
+                            Messages.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
+                        End SyncLock
+                    End If
                     ClickButton(frm, Answer)
                 Case "DialogForm"
                     frm.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = FileName
