@@ -21,6 +21,19 @@ Public Class FormsTests
     End Function
 
     <Fact>
+    Public Sub Start_ListsThePortsShowsNoConnectionAndCleansOldExportFiles()
+        Dim strOldExport As String = New clsSharedFunctions().tempFileName()
+        File.WriteAllText(strOldExport, "left by an earlier run")
+        Using frm As New frmMain
+            frm.Show()
+            Assert.False(File.Exists(strOldExport))
+            Assert.Equal("No connection has been made", frm.UltraStatusBar1.Panels.Item("pnlDeviceAwake").Text)
+            Dim cmbPort = CType(frm.UltraToolbarsManager1.Tools("cmbComPort"), Infragistics.Win.UltraWinToolbars.ComboBoxTool)
+            Assert.Equal(IO.Ports.SerialPort.GetPortNames(), cmbPort.ValueList.ValueListItems.Cast(Of Infragistics.Win.ValueListItem)().Select(Function(i) i.DisplayText))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Configurations_ImportReplacesAnIdentifiersRows_SavesReloadsAndExports()
         If File.Exists(strConfigFile) Then File.Delete(strConfigFile)
         Using user As New DialogAnswerer
