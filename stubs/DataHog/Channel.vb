@@ -18,7 +18,6 @@ Public Class Channel
     End Enum
 
     Public Property Number As Integer
-    Public Property Name As String
     Public Property Sensor As SensorKind
     ''' <summary>0 signed raw, 1 linear (full scale, decimal point, offset), 2 thermistor table,
     ''' 3 humidity calibration, 4 raw.</summary>

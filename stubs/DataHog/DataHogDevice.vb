@@ -68,12 +68,12 @@ Public Class DataHogDevice
     Public Sub New(ByVal port As PseudoTerminal, ByVal clockStart As DateTime)
         ptyPort = port
         SetClock(clockStart)
-        Channels.Add(New Channel With {.Number = 0, .Name = "TEMPERATURE", .Sensor = Channel.SensorKind.Thermistor, .ScalingCode = 2})
-        Channels.Add(New Channel With {.Number = 1, .Name = "HUMIDITY", .Sensor = Channel.SensorKind.Humidity, .ScalingCode = 3})
-        Channels.Add(New Channel With {.Number = 2, .Name = "PRESSURE", .Sensor = Channel.SensorKind.Pressure, .ScalingCode = 1, .FullScale = 19000, .DecimalPoint = 1, .Offset = 100})
-        Channels.Add(New Channel With {.Number = 3, .Name = "VOLTAGE", .Sensor = Channel.SensorKind.Voltage, .ScalingCode = 1, .FullScale = 9500, .DecimalPoint = 2, .Offset = -50})
-        Channels.Add(New Channel With {.Number = 4, .Name = "PULSES", .Sensor = Channel.SensorKind.Counter, .ScalingCode = 4})
-        Channels.Add(New Channel With {.Number = 5, .Name = "DIFFERENTIAL", .Sensor = Channel.SensorKind.Differential, .ScalingCode = 0})
+        Channels.Add(New Channel With {.Number = 0, .Sensor = Channel.SensorKind.Thermistor, .ScalingCode = 2})
+        Channels.Add(New Channel With {.Number = 1, .Sensor = Channel.SensorKind.Humidity, .ScalingCode = 3})
+        Channels.Add(New Channel With {.Number = 2, .Sensor = Channel.SensorKind.Pressure, .ScalingCode = 1, .FullScale = 19000, .DecimalPoint = 1, .Offset = 100})
+        Channels.Add(New Channel With {.Number = 3, .Sensor = Channel.SensorKind.Voltage, .ScalingCode = 1, .FullScale = 9500, .DecimalPoint = 2, .Offset = -50})
+        Channels.Add(New Channel With {.Number = 4, .Sensor = Channel.SensorKind.Counter, .ScalingCode = 4})
+        Channels.Add(New Channel With {.Number = 5, .Sensor = Channel.SensorKind.Differential, .ScalingCode = 0})
     End Sub
 
 #Region "State"
@@ -353,7 +353,6 @@ Public Class DataHogDevice
     Private Sub ShowSetupMenu()
         enmState = DeviceState.SetupMenu
         Send(vbCrLf & vbCrLf & "                                - SETUP MENU -" & vbCrLf & vbCrLf &
-             "      1   CHANNEL PARAMETERS" & vbCrLf &
              "      5   SET IDENTIFIER" & vbCrLf &
              "      6   BACK TO MAIN MENU" & vbCrLf & vbCrLf &
              "  SELECT > ", "setup menu")
@@ -361,17 +360,6 @@ Public Class DataHogDevice
 
     Private Sub SetupMenuKey(ByVal key As Char)
         Select Case key
-            Case "1"c
-                Dim sb As New StringBuilder
-                sb.Append(vbCrLf & vbCrLf & "CH  NAME           SCALING  FULL SCALE  DEC PT  OFFSET" & vbCrLf)
-                For Each c As Channel In Channels
-                    sb.Append(c.Number.ToString().PadLeft(2)).Append("  ").Append(c.Name.PadRight(15)) _
-                      .Append(c.ScalingCode.ToString().PadLeft(7)).Append(c.FullScale.ToString().PadLeft(12)) _
-                      .Append(c.DecimalPoint.ToString().PadLeft(8)).Append(c.Offset.ToString().PadLeft(8)).Append(vbCrLf)
-                Next
-                sb.Append("HUMIDITY CALIBRATION  HIGH " & RhCountHigh & " COUNTS = " & RhPercentHigh & "  LOW " & RhCountLow & " COUNTS = " & RhPercentLow & vbCrLf & vbCrLf & PROCEED)
-                enmState = DeviceState.AnyKeyToSetupMenu
-                Send(sb.ToString(), "channel parameters")
             Case "5"c
                 enmState = DeviceState.EnterIdentifier
                 strEntry.Clear()
@@ -438,7 +426,7 @@ Public Class DataHogDevice
         sb.Append("LOG INTERVAL   : " & LogIntervalSeconds & " SECONDS" & vbCrLf)
         sb.Append("CHANNELS       :")
         For Each c As Channel In Channels
-            sb.Append(" " & c.Number & "=" & c.Name)
+            sb.Append(" " & c.Number & "=" & c.Sensor.ToString().ToUpperInvariant())
         Next
         sb.Append(vbCrLf & New String("-"c, 80) & vbCrLf)
         For Each r As Reading In lstReadings

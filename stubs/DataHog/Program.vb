@@ -1,6 +1,6 @@
 ' Stands in for a DataHog data logger on a serial port, for running galvotix without the device.
 ' Usage: mono DataHog.exe [LINK] [--id IDENTIFIER] [--clock "yyyy-MM-dd HH:mm:ss"]
-'                         [--interval SECONDS] [--battery VOLTS] [--baud RATE]
+'                         [--interval SECONDS] [--battery VOLTS]
 ' LINK (default /dev/ttyUSB9) is where the port appears; Ctrl+C stops it and removes the link.
 ' The program needs libmodemlines.so (built beside this project) in LD_PRELOAD to open the port.
 Imports System.Globalization
@@ -16,7 +16,6 @@ Module Program
         Dim dtClock As DateTime = DateTime.Now
         Dim intInterval As Integer = 5
         Dim dblBattery As Double = 7.9
-        Dim intBaud As Integer = 9600
 
         Try
             Dim i As Integer = 0
@@ -32,9 +31,6 @@ Module Program
                         If intInterval < 1 Then Throw New ArgumentException("the interval is at least 1 second")
                     Case "--battery"
                         i += 1 : dblBattery = Double.Parse(args(i), CultureInfo.InvariantCulture)
-                    Case "--baud"
-                        i += 1 : intBaud = Integer.Parse(args(i), CultureInfo.InvariantCulture)
-                        If intBaud < 10 Then Throw New ArgumentException("the baud rate is at least 10")
                     Case "-h", "--help"
                         Usage()
                         Return 0
@@ -69,7 +65,6 @@ Module Program
         If strId IsNot Nothing Then device.Identifier = strId
         device.LogIntervalSeconds = intInterval
         device.BatteryAtStart = dblBattery
-        device.CharsPerSecond = Math.Max(1, intBaud \ 10)
 
         Console.WriteLine("DataHog stand-in on " & strLink & " -> " & ptyPort.SlavePath & ", identifier " & device.Identifier &
                           ", clock " & device.DeviceNow().ToString("dd.MM.yy HH:mm:ss", CultureInfo.InvariantCulture) &
@@ -108,7 +103,7 @@ Module Program
     End Function
 
     Private Sub Usage()
-        Console.Error.WriteLine("usage: mono DataHog.exe [LINK] [--id IDENTIFIER] [--clock ""yyyy-MM-dd HH:mm:ss""] [--interval SECONDS] [--battery VOLTS] [--baud RATE]")
+        Console.Error.WriteLine("usage: mono DataHog.exe [LINK] [--id IDENTIFIER] [--clock ""yyyy-MM-dd HH:mm:ss""] [--interval SECONDS] [--battery VOLTS]")
         Console.Error.WriteLine("  LINK defaults to /dev/ttyUSB9; the identifier has 12 characters.")
     End Sub
 

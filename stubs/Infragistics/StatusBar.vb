@@ -50,33 +50,16 @@ Namespace Infragistics.Win.UltraWinStatusBar
 
     ''' <summary>The panels of a status bar, in the order shown.</summary>
     Public Class UltraStatusPanelsCollection
+        Inherits KeyedItems(Of UltraStatusPanel)
+
         Private ReadOnly mOwner As UltraStatusBar
-        Private ReadOnly mPanels As New List(Of UltraStatusPanel)
 
         Friend Sub New(owner As UltraStatusBar)
+            MyBase.New(Function(p) p.Key)
             mOwner = owner
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mPanels.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(index As Integer) As UltraStatusPanel
-            Get
-                Return mPanels(index)
-            End Get
-        End Property
-
-        ''' <summary>The panel with this key, or Nothing.</summary>
-        Default Public ReadOnly Property Item(key As String) As UltraStatusPanel
-            Get
-                Return mPanels.Find(Function(p) p.Key = key)
-            End Get
-        End Property
-
-        Public Function Add(key As String, style As PanelStyle) As UltraStatusPanel
+        Public Overloads Function Add(key As String, style As PanelStyle) As UltraStatusPanel
             Dim panel As New UltraStatusPanel()
             panel.Key = key
             panel.Style = style
@@ -84,14 +67,8 @@ Namespace Infragistics.Win.UltraWinStatusBar
             Return panel
         End Function
 
-        Public Sub AddRange(panels As UltraStatusPanel())
-            For Each panel As UltraStatusPanel In panels
-                Add(panel)
-            Next
-        End Sub
-
-        Private Sub Add(panel As UltraStatusPanel)
-            mPanels.Add(panel)
+        Protected Overrides Sub InsertItem(index As Integer, panel As UltraStatusPanel)
+            MyBase.InsertItem(index, panel)
             mOwner.Items.Add(panel.Label)
         End Sub
     End Class

@@ -472,40 +472,11 @@ Namespace Infragistics.Win.UltraWinToolbars
 
     ''' <summary>Tools in order; reached by position or by key.</summary>
     Public Class ToolsCollection
-        Implements IEnumerable(Of ToolBase)
+        Inherits KeyedItems(Of ToolBase)
 
-        Private ReadOnly mTools As New List(Of ToolBase)
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mTools.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(index As Integer) As ToolBase
-            Get
-                Return mTools(index)
-            End Get
-        End Property
-
-        ''' <summary>The tool with this key, or Nothing.</summary>
-        Default Public ReadOnly Property Item(key As String) As ToolBase
-            Get
-                Return mTools.Find(Function(t) t.Key = key)
-            End Get
-        End Property
-
-        Public Sub AddRange(tools As ToolBase())
-            mTools.AddRange(tools)
+        Public Sub New()
+            MyBase.New(Function(t) t.Key)
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of ToolBase) Implements IEnumerable(Of ToolBase).GetEnumerator
-            Return mTools.GetEnumerator()
-        End Function
-
-        Private Function GetEnumeratorUntyped() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mTools.GetEnumerator()
-        End Function
     End Class
 
     Public Class ToolbarSettings
@@ -557,39 +528,11 @@ Namespace Infragistics.Win.UltraWinToolbars
     End Class
 
     Public Class ToolbarsCollection
-        Implements IEnumerable(Of UltraToolbar)
+        Inherits KeyedItems(Of UltraToolbar)
 
-        Private ReadOnly mToolbars As New List(Of UltraToolbar)
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mToolbars.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(index As Integer) As UltraToolbar
-            Get
-                Return mToolbars(index)
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(key As String) As UltraToolbar
-            Get
-                Return mToolbars.Find(Function(t) t.Key = key)
-            End Get
-        End Property
-
-        Public Sub AddRange(toolbars As UltraToolbar())
-            mToolbars.AddRange(toolbars)
+        Public Sub New()
+            MyBase.New(Function(t) t.Key)
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of UltraToolbar) Implements IEnumerable(Of UltraToolbar).GetEnumerator
-            Return mToolbars.GetEnumerator()
-        End Function
-
-        Private Function GetEnumeratorUntyped() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mToolbars.GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>A group of state buttons; kept, state buttons toggle on their own.</summary>

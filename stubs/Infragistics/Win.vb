@@ -141,6 +141,30 @@ Namespace Infragistics.Win
         End Function
     End Class
 
+    ''' <summary>Items in the order added, reached by position or by key.</summary>
+    Public Class KeyedItems(Of T)
+        Inherits System.Collections.ObjectModel.Collection(Of T)
+
+        Private ReadOnly keyOf As Func(Of T, String)
+
+        Protected Sub New(keyOf As Func(Of T, String))
+            Me.keyOf = keyOf
+        End Sub
+
+        ''' <summary>The item with this key, or Nothing.</summary>
+        Default Public Overloads ReadOnly Property Item(key As String) As T
+            Get
+                Return Me.FirstOrDefault(Function(i) keyOf(i) = key)
+            End Get
+        End Property
+
+        Public Sub AddRange(items As T())
+            For Each i As T In items
+                Add(i)
+            Next
+        End Sub
+    End Class
+
     ''' <summary>The items of a ValueList, in the order added.</summary>
     Public Class ValueListItemsCollection
         Inherits System.Collections.ObjectModel.Collection(Of ValueListItem)
