@@ -89,8 +89,6 @@ namespace TranslateBinaryDataToAscii
 
         bool ReadBinaryData()
         {
-            StreamWriter MyFile = null;
-            BinaryReader br;
             long ActualValue;
             byte chan_number;
             byte[] data;
@@ -98,7 +96,6 @@ namespace TranslateBinaryDataToAscii
             long data_idx, data_len, a_high_data, a_low_data;
             string datetime_str = string.Empty;
             int f;
-            FileStream fs;
             FileInfo fi;
             byte h, m, s, day, mon;
             long lngBinaryLength;
@@ -134,8 +131,9 @@ namespace TranslateBinaryDataToAscii
 
             fi = new FileInfo(binaryDataFilePath);
             lngBinaryLength = fi.Length;
-             fs = new FileStream(binaryDataFilePath, FileMode.Open, FileAccess.Read);
-             br = new BinaryReader(fs);
+            // The reader, the stream and the output writer are closed however decoding ends.
+            using FileStream fs = new FileStream(binaryDataFilePath, FileMode.Open, FileAccess.Read);
+            using BinaryReader br = new BinaryReader(fs);
             // The whole recording is loaded at once, so its length must fit in an Int32.
             data = br.ReadBytes(Convert.ToInt32(lngBinaryLength));
 
@@ -148,10 +146,7 @@ namespace TranslateBinaryDataToAscii
                 throw new Exception(binaryDataFilePath + " file is invalid.");
             }
 
-            if (IsOutputByFile)
-            {
-                MyFile = new StreamWriter(outputFilePath);
-            }
+            using StreamWriter MyFile = IsOutputByFile ? new StreamWriter(outputFilePath) : null;
 
             if (IsOutputByFile)
             {
@@ -186,6 +181,13 @@ namespace TranslateBinaryDataToAscii
                 while (nextRecord)
                 {
                     nextRecord = false;
+                    // A record whose timestamp, or the byte after it, lies past the end of the data
+                    // is not decoded.
+                    if (data_idx + 7 >= data_len)
+                    {
+                        reachedEnd = true;
+                        break;
+                    }
                     data_idx = data_idx + 1;
                     h = data[(int)data_idx]; // hour
                     // Each timestamp field is range-checked in turn. If any field fails, decoding
@@ -247,6 +249,14 @@ namespace TranslateBinaryDataToAscii
                                                     {
                                                         nextRecord = true;
                                                     }
+                                                    break;
+                                                }
+
+                                                // A reading cut off at the end of the data is
+                                                // dropped.
+                                                if (data_idx + 3 >= data_len)
+                                                {
+                                                    reachedEnd = true;
                                                     break;
                                                 }
 
@@ -772,7 +782,7 @@ namespace TranslateBinaryDataToAscii
                         }
                         else
                         {
-                            if (i > 121)
+                            if (i > 122)
                             {
                                 ScaledData = 102d;
                                 return ScaledData;

@@ -117,6 +117,23 @@ namespace TranslateBinaryDataToAscii.Tests
             }, lines);
         }
 
+        // The data is cut at every byte of a second record: after its marker, inside its
+        // timestamp and inside its reading. The whole first record is still written.
+        [Fact]
+        public void Writes_the_whole_records_of_data_that_ends_inside_a_record()
+        {
+            var par = Params(1873, (0, 4, 0, 0, 0));
+            var records = new byte[] { 30, 10, 0, 0, 1, 1, 20, 44, 0, 0, 1, 30, 11, 0, 0, 1, 1, 20, 44, 0, 0 };
+            for (int length = 12; length <= records.Length; length++)
+            {
+                var bin = Binary(records.Take(length).ToArray());
+
+                var lines = Lines(new SmartDataClass().Translate_Binary_Data_to_ascii(bin, par, false));
+
+                Assert.Equal(new[] { "", Header, "", "10:00:00 01/01/2020   0  0000001.00000 " }, lines);
+            }
+        }
+
         // Lengths: -1 = file missing; 6 and 1872 are one byte short of the minimum.
         [Theory]
         [InlineData(true, 30, 1873, "Enter the output file path.")]
