@@ -38,9 +38,12 @@ Public Class clsSharedFunctions
 
     End Function
 
+    ' One generator for every call, so two names asked for within the same millisecond differ.
+    Private Shared ReadOnly randomGenerator As New Random
+
     'function to generate a random integer
     Public Function RandomNumber(ByVal MaxNumber As Integer, Optional ByVal MinNumber As Integer = 0) As Integer
-        Dim n As New Random(DateTime.Now.Millisecond)
+        Dim n As Random = randomGenerator
         Dim strTempTwo As Integer
 
         ' Bounds passed in reverse are swapped, because Random.Next throws when min exceeds max.

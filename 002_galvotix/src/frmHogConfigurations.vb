@@ -90,7 +90,10 @@ Public Class frmHogConfigurations
                         ' throws and ends the import with a message. Fields may not contain
                         ' commas, since the split ignores quotes.
                         datarow.ItemArray = fields.ToArray()
+                    Next
 
+                    ' The master is changed only once every line has been read.
+                    For Each datarow As DataRow In hogConfiguration.Tables(0).Rows
                         ' The master is scanned only when the identifier changes, once per run of
                         ' lines for a device (lines A, A, B give two scans). Only the master loses
                         ' rows, so imported rows already added for the same device are kept.

@@ -24,6 +24,8 @@ Public Class FormsTests
     Public Sub Start_ListsThePortsShowsNoConnectionAndCleansOldExportFiles()
         Dim strOldExport As String = New clsSharedFunctions().tempFileName()
         File.WriteAllText(strOldExport, "left by an earlier run")
+        ' Two names asked for at once differ.
+        Assert.NotEqual(New clsSharedFunctions().tempFileName(), New clsSharedFunctions().tempFileName())
         Using frm As New frmMain
             frm.Show()
             Assert.False(File.Exists(strOldExport))
@@ -44,6 +46,11 @@ Public Class FormsTests
             ' A second import of one identifier replaces that identifier's rows and keeps the others.
             user.FileName = WriteCsv("Identifier,Channel No.,Sensor Type,Units,Serial No.", "HOG000000001,5,Pressure,kPa,S9")
             frm.btnImport.PerformClick()
+            Assert.Equal({"HOG000000002,1,Temp,C,S3", "HOG000000001,5,Pressure,kPa,S9"}, Rows(frm))
+            ' A later line with a field too many is reported, and the lines before it change nothing.
+            user.FileName = WriteCsv("Identifier,Channel No.,Sensor Type,Units,Serial No.", "HOG000000002,4,Temp,C,S4", "HOG000000001,6,Temp,C,S6,extra")
+            frm.btnImport.PerformClick()
+            Assert.True(user.HasMessage("Error importing"))
             Assert.Equal({"HOG000000002,1,Temp,C,S3", "HOG000000001,5,Pressure,kPa,S9"}, Rows(frm))
 
             ' Closing with unsaved changes asks first; No keeps the window open.
