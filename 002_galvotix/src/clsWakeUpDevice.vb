@@ -33,7 +33,10 @@ Public Class clsWakeUpDevice
             ' Code page 28591 is ISO-8859-1, which maps each byte to exactly one character.
             strResponseText = System.Text.Encoding.GetEncoding(28591).GetString(e.Buffer)
             Console.Write(strResponseText)
-            strAllResponsesForWakeUp.Append(strResponseText)
+            ' The wake-up loop reads and replaces the buffer on its own thread.
+            SyncLock accessLock
+                strAllResponsesForWakeUp.Append(strResponseText)
+            End SyncLock
         Catch ex As Exception
             Console.WriteLine(ex.Message)
         End Try
@@ -44,7 +47,9 @@ Public Class clsWakeUpDevice
     Protected Friend Sub wakeUpDeviceGetToMainMenu()
 
         ' Starts a fresh buffer so text from an earlier attempt cannot satisfy the menu check.
-        strAllResponsesForWakeUp = New System.Text.StringBuilder()
+        SyncLock accessLock
+            strAllResponsesForWakeUp = New System.Text.StringBuilder()
+        End SyncLock
         Dim intCounterTemp As Integer = 0
         Dim blnContinueLoop As Boolean = True
 
@@ -69,10 +74,13 @@ Public Class clsWakeUpDevice
         Do Until blnContinueLoop = False
 
 
-            If strAllResponsesForWakeUp.Length > 499 Then
-                ' Only the last 500 characters are checked, so banner text sent earlier cannot
-                ' block detection.
-                strTemp = strAllResponsesForWakeUp.ToString.Substring(strAllResponsesForWakeUp.ToString.Length - 500)
+            SyncLock accessLock
+                strTemp = strAllResponsesForWakeUp.ToString
+            End SyncLock
+            If strTemp.Length > 0 Then
+                ' Only the last 500 characters (all of them, when fewer have come) are checked, so
+                ' banner text sent earlier cannot block detection.
+                strTemp = strTemp.Substring(Math.Max(0, strTemp.Length - 500))
                 ' The menu counts as reached only if the log prompt, the key prompt and the banner
                 ' are all absent from that window.
                 If strTemp.ToString.Contains("- MAIN MENU -") And Not strTemp.Contains("RETURNING TO LOG") And Not strTemp.Contains("ANY KEY TO PROCEED") And Not strTemp.Contains("BRAREREX") Then

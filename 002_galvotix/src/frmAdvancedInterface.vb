@@ -84,8 +84,7 @@ Public Class frmAdvancedInterface
             ' Ctrl+P is added to the buffer but not sent here; it stays in the toolbar text box
             ' and goes out together with the next key.
             Case Chr(16) 'ctrl p (do not bypass these keys)
-            Case Chr(27) 'esc
-                DirectCast(Me.MdiParent, frmMain).writeASCIIToPort(Chr(27))
+            Case Chr(27) 'esc (it is in the buffer, so it goes out once)
                 transmitTextChanged()
             Case Else
                 transmitTextChanged()
@@ -102,8 +101,7 @@ Public Class frmAdvancedInterface
 
         Select Case e.KeyChar
             Case Chr(16) 'ctrl p (do not bypass these keys)
-            Case Chr(27) 'esc
-                DirectCast(Me.MdiParent, frmMain).writeASCIIToPort(Chr(27))
+            Case Chr(27) 'esc (it is in the buffer, so it goes out once)
                 transmitTextChanged()
             Case Else
                 transmitTextChanged()

@@ -145,6 +145,7 @@ Public Class frmMain
             Dim r As MsgBoxResult = MsgBox("Another version of " & info.FullName & " is running. Are you sure that you would like to continue?.", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Application.ProductName)
 
             If r = vbNo Then
+                Application.Exit()
                 Exit Sub
             End If
 
@@ -447,11 +448,11 @@ Public Class frmMain
 
             Try
                 ' Code page 28591 maps each byte to exactly one character, so the binary chunk can
-                ' be searched as text without changing its length or positions.
-                newReceivedData = System.Text.Encoding.GetEncoding(28591).GetString(e.Buffer)
+                ' be searched as text without changing its length or positions. The last three
+                ' characters of the chunk before are searched with it, so a marker split across two
+                ' Received events is seen too.
+                newReceivedData = Strings.Right(newReceivedData, 3) & System.Text.Encoding.GetEncoding(28591).GetString(e.Buffer)
 
-                ' Only this chunk is searched. The marker is seen only if all four letters arrive
-                ' in the same Received event.
                 If newReceivedData.Contains("STOP") Then
                     ' The mode leaves BinaryDataOffload before the parameter request starts.
                     ' Replies to the escapes sent by attempBinaryParamOffload therefore go down
@@ -534,13 +535,17 @@ Public Class frmMain
                     ' end-of-dump prompt.
                     If strASCIIToDump.Length >= 150 Then
                         If strASCIIToDump.ToString(150, strASCIIToDump.Length - 150).Contains("ANY KEY TO PROCEED") Then
-                            saveDumpedASCIDataToFile()
-                            MsgBox("The data download is complete", vbOKOnly Or MsgBoxStyle.Information, Application.ProductName)
-                            Thread.Sleep(intGenericSleepInMilliSecs)
-                            ' This chunk is not yet in strAllResponses. It is appended below and
-                            ' then added to rtbRX by Set_textBoxOutText, so it appears once.
-                            frmAdvInterface.rtbRX.Text = strAllResponses.ToString
-                            Call wakeUpDevice()
+                            ' The windows are changed on their own thread; this thread waits.
+                            Me.Invoke(Sub()
+                                          saveDumpedASCIDataToFile()
+                                          MsgBox("The data download is complete", vbOKOnly Or MsgBoxStyle.Information, Application.ProductName)
+                                          Thread.Sleep(intGenericSleepInMilliSecs)
+                                          ' This chunk is not yet in strAllResponses. It is appended
+                                          ' below and then added to rtbRX by Set_textBoxOutText, so
+                                          ' it appears once.
+                                          frmAdvInterface.rtbRX.Text = strAllResponses.ToString
+                                          Call wakeUpDevice()
+                                      End Sub)
                         End If
 
                     End If
@@ -819,11 +824,11 @@ Public Class frmMain
             writeASCIIToPort(4)
             Thread.Sleep(intGenericSleepInMilliSecs)
             writeASCIIToPort(" ")
+            ' Each dump collects into a new buffer, made before the replies are sent to it.
+            strASCIIToDump = New System.Text.StringBuilder
             enmCurrentApplicationMode = ApplicationMode.DumpASCII
             frmProgressIndicator.TopMost = True
             frmProgressIndicator.Show()
-            ' Each dump collects into a new buffer.
-            strASCIIToDump = New System.Text.StringBuilder
         Else
             MsgBox("The device is not in main menu mode. Please try again", vbOKOnly Or MsgBoxStyle.Information, Application.ProductName)
         End If
@@ -847,13 +852,13 @@ Public Class frmMain
             Or enmCurrentApplicationMode = ApplicationMode.MainMenuMode _
             Or enmCurrentApplicationMode = ApplicationMode.AttemptingToDisconnect Then
 
-            ' Under 500 characters of history, the device is always reported as not at the main
-            ' menu.
-            If strAllResponses.Length >= 500 Then
+            ' With no history, the device is reported as not at the main menu.
+            If strAllResponses.Length > 0 Then
 
-                ' Only the last 500 characters count. The menu banner must be present, and none of
-                ' the three other phrases may appear in that window.
-                strCheckIfDeviceIsAtMenu = strAllResponses.ToString.Substring(strAllResponses.ToString.Length - 500)
+                ' Only the last 500 characters (all of them, when fewer have come) count. The menu
+                ' banner must be present, and none of the three other phrases may appear in that
+                ' window.
+                strCheckIfDeviceIsAtMenu = strAllResponses.ToString.Substring(Math.Max(0, strAllResponses.Length - 500))
 
                 If strCheckIfDeviceIsAtMenu.ToString.Contains("- MAIN MENU -") And Not (strCheckIfDeviceIsAtMenu.Contains("RETURNING TO LOG") Or _
                                                                                         strCheckIfDeviceIsAtMenu.Contains("ANY KEY TO PROCEED") Or _
@@ -1003,6 +1008,8 @@ Public Class frmMain
                 ' Any input still pending is discarded before the merge reads the two temporary
                 ' files.
                 comSerialPort.ClearInputBuffer()
+                ' The reply to this escape is text, kept out of PARMFILE.BIN.
+                enmCurrentApplicationMode = ApplicationMode.Unknown
                 writeASCIIToPort(Chr(27))
                 Thread.Sleep(intSlowDelaySleepInMilliSecs)
                 frmProgressIndicator.ULLoadingText.Text = "Merge Binary Data"
@@ -1095,7 +1102,7 @@ Public Class frmMain
 
             Try
                 ' A value that does not convert to Decimal lands in the Catch. In that case the
-                ' leave-menu keys are not sent and the mode stays GetBatteryStatus.
+                ' leave-menu keys are not sent and the mode returns to Unknown.
                 Dim decBatteryVoltage As Decimal = CType( _
                     strBatteryVoltage.ToString.Substring(strBatteryVoltage.ToString.IndexOf("BATTERY VOLTAGE IS - ") + 21, 5), Decimal)
                 Dim batteryFrm As New frmBatteryState(decBatteryVoltage)
@@ -1111,6 +1118,8 @@ Public Class frmMain
             Catch ex As Exception
 
                 MsgBox("Unable to determine battery voltage.", MsgBoxStyle.Information, Application.ProductName)
+                ' Main-menu detection resumes, so later text does not reopen this message.
+                enmCurrentApplicationMode = ApplicationMode.Unknown
 
             End Try
 

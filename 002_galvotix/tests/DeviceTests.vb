@@ -344,6 +344,8 @@ Public Class DeviceTests
             user.FileName = Path.Combine(hog.TempDir, "download.txt")
             Tool(frm, "Download Data").PerformClick()
             Assert.True(WaitFor(Function() user.HasMessage("The data download is complete"), 90))
+            ' PARMFILE.BIN holds the stand-in's 2048 bytes of parameters and no reply to the escapes.
+            Assert.Equal(2048, New FileInfo(Path.Combine(hog.TempDir, "PARMFILE.BIN")).Length)
 
             Dim rows As String() = File.ReadAllLines(user.FileName).Where(Function(l) Regex.IsMatch(l, "^\d\d:\d\d:\d\d \d\d/\d\d/\d{4} ")).ToArray()
             Assert.Equal(intStored, rows.Length)
@@ -374,16 +376,18 @@ Public Class DeviceTests
             Awake(frm)
             Tool(frm, "Show Advanced Interface").PerformClick()
             Assert.True(Terminal(frm).Visible)
-            Terminal(frm).rtbRX.Focus()
-            ' "1" opens the status menu; the Esc key and Ctrl+C (the hidden Escape tool) each take
-            ' the logger back out of it.
-            For Each strEscape As String In {"ctrl+c", "Escape"}
+            ' "1" opens the status menu; the Esc key in either pane and Ctrl+C (the hidden Escape
+            ' tool) each take the logger back out of it, and no further, to logging.
+            For Each strEscape As String In {"ctrl+c", "Escape", "Escape TX"}
+                If strEscape.EndsWith("TX") Then Terminal(frm).rtbTX.Focus() Else Terminal(frm).rtbRX.Focus()
                 Dim intMark As Integer = Received(frm).Length
                 Press(frm, "1")
                 Assert.True(WaitFor(Function() Received(frm, intMark).Contains("- STATUS MENU -")))
                 intMark = Received(frm).Length
-                Press(frm, strEscape)
+                Press(frm, strEscape.Split(" "c)(0))
                 Assert.True(WaitFor(Function() Received(frm, intMark).Contains("- MAIN MENU -")))
+                WaitFor(Function() False, 1)
+                Assert.DoesNotContain("RETURNING TO LOG", Received(frm, intMark))
             Next
             Tool(frm, "Show Advanced Interface").PerformClick()
         End Sub)
@@ -428,9 +432,8 @@ Public Class DeviceTests
     <Fact>
     Public Sub MainMenu_CountsOnlyInTheLast500CharactersWithoutBannerOrPrompts()
         Run(Sub(frm, user)
-            Say(frm, "- MAIN MENU -".PadLeft(499, "="c))
-            Assert.NotEqual(UserMode, Status(frm))
-            Say(frm, " ")
+            ' The first text counts too, however short.
+            Say(frm, "- MAIN MENU -")
             Assert.Equal(UserMode, Status(frm))
             Assert.All(ActionsEnabled(frm), Sub(e) Assert.True(e))
             For Each strPhrase As String In {"BRAREREX", "PRESS ANY KEY TO PROCEED", ">>> RETURNING TO LOG MODE"}
@@ -455,8 +458,8 @@ Public Class DeviceTests
                 Tool(frm, strAction).PerformClick()
             Next
             Assert.Equal(Enumerable.Repeat("The device is not in main menu mode. Please try again", Actions.Length), user.Messages)
-            ' The logger shows its menu: the wake is over.
-            Say(frm, Menu500)
+            ' The logger shows its menu, however short: the wake is over.
+            Say(frm, "- MAIN MENU -")
             Assert.True(WaitFor(Function() InMenu(frm)))
         End Sub, True)
     End Sub
@@ -477,13 +480,30 @@ Public Class DeviceTests
             ' The ASCII dump, as its hidden tool starts it, ends by waking the logger.
             frm.enmCurrentApplicationMode = frmMain.ApplicationMode.DumpASCII
             frm.strASCIIToDump = New Text.StringBuilder
+            frm.frmProgressIndicator.Show()
             Say(frm, "- ASCII DATA DUMP -" & vbCrLf & "PRESS ANY KEY TO PROCEED" & vbCrLf)
             Say(frm, "12:00:01 01.02.30  0 00001 " & vbCrLf & New String(" "c, 120))
             Assert.False(user.HasMessage("The data download is complete"))
             Say(frm, New String("*"c, 80) & vbCrLf & "ANY KEY TO PROCEED ....... ")
             Assert.True(user.HasMessage("The data download is complete"))
+            Assert.False(frm.frmProgressIndicator.Visible)
             Say(frm, Menu500)
             Assert.True(WaitFor(Function() InMenu(frm)))
+        End Sub, True)
+    End Sub
+
+    <Fact>
+    Public Sub BinaryDumpEndMarker_IsSeenWhenItArrivesInTwoParts()
+        Run(Sub(frm, user)
+            Say(frm, Menu500)
+            user.FileName = Path.Combine(hog.TempDir, "split.txt")
+            Tool(frm, "Download Data").PerformClick()
+            hog.Say("ST")
+            WaitFor(Function() False, 1)
+            hog.Say("OP")
+            ' The parameters are asked for next.
+            Assert.True(WaitFor(Function() frm.enmCurrentApplicationMode = frmMain.ApplicationMode.ParamDataOffload))
+            frm.frmProgressIndicator.Hide()
         End Sub, True)
     End Sub
 
@@ -502,6 +522,14 @@ Public Class DeviceTests
             Assert.Empty(shown)
             Say(frm, " V")
             Assert.Equal({"Voltage : 6.625"}, shown)
+
+            ' A voltage that cannot be read is said once; then the menu counts again.
+            Say(frm, Menu500)
+            Tool(frm, "Check Battery").PerformClick()
+            Say(frm, vbCrLf & "BATTERY VOLTAGE IS - ?.?? V" & vbCrLf)
+            Say(frm, Menu500)
+            Assert.Equal({"Unable to determine battery voltage."}, user.Messages)
+            Assert.True(InMenu(frm))
         End Sub, True)
     End Sub
 #End Region
