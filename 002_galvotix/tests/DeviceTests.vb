@@ -378,13 +378,13 @@ Public Class DeviceTests
             Assert.True(Terminal(frm).Visible)
             ' "1" opens the status menu; the Esc key in either pane and Ctrl+C (the hidden Escape
             ' tool) each take the logger back out of it, and no further, to logging.
-            For Each strEscape As String In {"ctrl+c", "Escape", "Escape TX"}
-                If strEscape.EndsWith("TX") Then Terminal(frm).rtbTX.Focus() Else Terminal(frm).rtbRX.Focus()
+            For Each escape As (pane As TextBox, keys As String) In {(Terminal(frm).rtbRX, "ctrl+c"), (Terminal(frm).rtbRX, "Escape"), (Terminal(frm).rtbTX, "Escape")}
+                escape.pane.Focus()
                 Dim intMark As Integer = Received(frm).Length
                 Press(frm, "1")
                 Assert.True(WaitFor(Function() Received(frm, intMark).Contains("- STATUS MENU -")))
                 intMark = Received(frm).Length
-                Press(frm, strEscape.Split(" "c)(0))
+                Press(frm, escape.keys)
                 Assert.True(WaitFor(Function() Received(frm, intMark).Contains("- MAIN MENU -")))
                 WaitFor(Function() False, 1)
                 Assert.DoesNotContain("RETURNING TO LOG", Received(frm, intMark))
