@@ -10,7 +10,7 @@ namespace TranslateBinaryDataToAscii
         string binaryDataFilePath;
         string parameterFilePath;
         string outputFilePath;
-        string outPutData;
+        string outputData;
         bool IsOutputByFile;
         byte[] scalingCode;
         long[] axbFullScale;
@@ -70,7 +70,7 @@ namespace TranslateBinaryDataToAscii
                     }
                     else
                     {
-                        returnValue = outPutData;
+                        returnValue = outputData;
                     }
                 }
                 else
@@ -116,8 +116,7 @@ namespace TranslateBinaryDataToAscii
             // code is above 63 is found. That item is kept in txt and written as the header line
             // of the output. If no such item exists, txt holds whatever was read last.
             FileSystem.FileOpen(f, binaryDataFilePath, OpenMode.Input);
-            // Channel 1 is the same channel as f.
-            while (!FileSystem.EOF(1))
+            while (!FileSystem.EOF(f))
             {
                 FileSystem.Input(f, ref txt);
                 if (txt != string.Empty && Strings.Asc(txt) > 63)
@@ -154,7 +153,7 @@ namespace TranslateBinaryDataToAscii
             }
             else
             {
-                outPutData = "\r\n" + txt + "\r\n";
+                outputData = "\r\n" + txt + "\r\n";
             }
             // The first six bytes are never decoded; scanning for record markers starts at offset
             // 6. The length check above guarantees that this byte exists.
@@ -227,13 +226,13 @@ namespace TranslateBinaryDataToAscii
                                                 }
                                                 else
                                                 {
-                                                    outPutData = outPutData + "\r\n" + datetime_str + a_data;
+                                                    outputData = outputData + "\r\n" + datetime_str + a_data;
                                                 }
                                             }
                                             // A two-digit year below 90 is put in the 2000s and
                                             // the rest in the 1900s. For example, 23 gives 2023
                                             // and 95 gives 1995.
-                                            string yr = Convert.ToString(Interaction.IIf(Conversion.Val(year) < 90, "20" + year.ToString("00"), "19" + year.ToString("00")));
+                                            string yr = year < 90 ? "20" + year.ToString("00") : "19" + year.ToString("00");
                                             datetime_str = Strings.Format(h, "#00") + ":" + Strings.Format(m, "#00") + ":" + Strings.Format(s, "#00") + " " + Strings.Format(day, "#00") + "/" + Strings.Format(mon, "#00") + "/" + yr + " ";
                                             a_data = string.Empty;
 
@@ -312,7 +311,7 @@ namespace TranslateBinaryDataToAscii
                 }
                 else
                 {
-                    outPutData = outPutData + "\r\n" + datetime_str + a_data;
+                    outputData = outputData + "\r\n" + datetime_str + a_data;
                 }
             }
 
@@ -361,20 +360,20 @@ namespace TranslateBinaryDataToAscii
             // The first eight bytes hold four 16-bit values, high byte first: the high calibration
             // count, the high percentage, the low count and the low percentage. These are used by
             // humidity scaling (code 3).
-            byte_data_1 = data[(int)0];
-            byte_data_2 = data[(int)1];
+            byte_data_1 = data[0];
+            byte_data_2 = data[1];
             rhCalCntHi = byte_data_1 * 256 + byte_data_2;
 
-            byte_data_1 = data[(int)2];
-            byte_data_2 = data[(int)3];
+            byte_data_1 = data[2];
+            byte_data_2 = data[3];
             rhCalPCHi = byte_data_1 * 256 + byte_data_2;
 
-            byte_data_1 = data[(int)4];
-            byte_data_2 = data[(int)5];
+            byte_data_1 = data[4];
+            byte_data_2 = data[5];
             rhCalCntLo = byte_data_1 * 256 + byte_data_2;
 
-            byte_data_1 = data[(int)6];
-            byte_data_2 = data[(int)7];
+            byte_data_1 = data[6];
+            byte_data_2 = data[7];
             rhCalPCLo = byte_data_1 * 256 + byte_data_2;
 
             // scaling code
@@ -437,8 +436,8 @@ namespace TranslateBinaryDataToAscii
         object GetScaledData(int CurrentChannel, long ChannelData)
         {
             int i, diff_1, diff_2;
-            float k, exp, dec_pt_sign, scale = 0f, mx_b;
-            long vacon;
+            float k, countAtZero, dec_pt_sign, scale = 0f, mx_b;
+            long tableValue;
             object ScaledData;
             float[] tbl_si507 =
             {
@@ -768,15 +767,15 @@ namespace TranslateBinaryDataToAscii
                 // below every entry (below 287) returns 102.
                 do
                 {
-                    vacon = (long)Math.Round(tbl_si507[i]);
-                    if (vacon <= ChannelData & i == 0)
+                    tableValue = (long)Math.Round(tbl_si507[i]);
+                    if (tableValue <= ChannelData & i == 0)
                     {
                         ScaledData = -21d;
                         return ScaledData;
                     }
                     else
                     {
-                        if (vacon <= ChannelData)
+                        if (tableValue <= ChannelData)
                         {
                             break;
                         }
@@ -794,7 +793,7 @@ namespace TranslateBinaryDataToAscii
                         }
                     }
                 }
-                while (vacon > ChannelData);
+                while (tableValue > ChannelData);
 
                 // This interpolates between the entry found and the one above it. The result is i
                 // - 20 - fraction. For example, reading 9364 gives i=1, diff_1 = 9421-9307 = 114
@@ -819,16 +818,16 @@ namespace TranslateBinaryDataToAscii
                 float b, val;
 
                 // This is the two-point calibration line. b is the counts per unit of percentage,
-                // and exp is the count at 0 percent.
+                // and countAtZero is the count at 0 percent.
                 m = (rhCalCntHi - rhCalCntLo);
                 c = (rhCalPCHi - rhCalPCLo);
                 b = m / c;
 
-                exp = rhCalCntLo - b * rhCalPCLo;
+                countAtZero = rhCalCntLo - b * rhCalPCLo;
 
                 // The reading is converted to an index into tbl_dhthi. It is clamped to 0..100 so
                 // that the Int(val)+1 lookup stays within the 105-entry table.
-                val = (ChannelData - exp) / b / 10F;
+                val = (ChannelData - countAtZero) / b / 10F;
                 if (val > 100)
                 {
                     val = 100;
