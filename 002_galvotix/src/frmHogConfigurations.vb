@@ -34,7 +34,7 @@ Public Class frmHogConfigurations
         End If
     End Sub
 
-    Private Sub frmBatteryState_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub frmHogConfigurations_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' Dropping the last folder of the all-users data path (the version folder) puts the file
         ' one level up. This path must match the one built in btnSave_Click.
         Dim appDataLocation As String = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.Substring(0, My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData.LastIndexOf(Path.DirectorySeparatorChar)) & "\HogSConfigurations.xml"

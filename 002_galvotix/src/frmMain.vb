@@ -35,7 +35,7 @@ Public Class frmMain
     Dim strTempDir As String = Environment.GetEnvironmentVariable("TEMP")
     Dim strFileSaveLocation As String = "c:\datahog_exported.txt"
     Dim intFastSleepInMilliSecs As Integer = 500
-    Dim intDefaultPortDelayinNillisecs As Integer = 2000
+    Dim intDefaultPortDelayInMilliSecs As Integer = 2000
     Dim intGenericSleepInMilliSecs As Integer = 1000
     Dim intSlowDelaySleepInMilliSecs As Integer = 2000
     Dim intVerySlowDelaySleepInMilliSecs As Integer = 4000
@@ -134,7 +134,7 @@ Public Class frmMain
         ' Get the value of the executing assembly
         Dim info As Reflection.Assembly
         info = System.Reflection.Assembly.GetExecutingAssembly()
-        Dim filepath() As String = Split(info.Location.ToString, "\")
+        Dim filepath() As String = Split(info.Location, "\")
         Dim filename As String = filepath.GetValue(filepath.Length - 1)
 
 
@@ -174,7 +174,7 @@ Public Class frmMain
         If arrPortList.Length > 0 Then
 
             For Each strComPort As String In arrPortList
-                vlPortList.ValueListItems.Add(New Infragistics.Win.ValueListItem(strComPort.ToString()))
+                vlPortList.ValueListItems.Add(New Infragistics.Win.ValueListItem(strComPort))
             Next
 
             CType(UltraToolbarsManager1.Tools.Item("cmbComPort"), Infragistics.Win.UltraWinToolbars.ComboBoxTool).ValueList = vlPortList
@@ -188,7 +188,7 @@ Public Class frmMain
 
         AddHandler comSerialPort.Received, AddressOf comSerialPort_Received
         ' The interval comes from the port delay, 2000 ms.
-        tmrParamDownloadChecker.Interval = intDefaultPortDelayinNillisecs
+        tmrParamDownloadChecker.Interval = intDefaultPortDelayInMilliSecs
 
     End Sub
 
@@ -214,7 +214,7 @@ Public Class frmMain
             End If
 
         Catch ex As Exception
-            MsgBox("Exception thrown by GetProcessesByName('" + processName + "') : " + ex.Message, MsgBoxStyle.Critical, Application.ProductName.ToString & " : ModStart.CheckForDuplicateProcess")
+            MsgBox("Exception thrown by GetProcessesByName('" + processName + "') : " + ex.Message, MsgBoxStyle.Critical, Application.ProductName & " : ModStart.CheckForDuplicateProcess")
 
         End Try
 
@@ -389,7 +389,7 @@ Public Class frmMain
             ' Value is the DataValue from the designer list, not the shown text.
             comSerialPort.ParityBits = CType(UltraToolbarsManager1.Tools.Item("cmbParity"), Infragistics.Win.UltraWinToolbars.ComboBoxTool).Value  ' 0
             comSerialPort.StopBits = CType(UltraToolbarsManager1.Tools.Item("cmbStop"), Infragistics.Win.UltraWinToolbars.ComboBoxTool).Value  ' 0
-            comSerialPort.Delay = intDefaultPortDelayinNillisecs
+            comSerialPort.Delay = intDefaultPortDelayInMilliSecs
             comSerialPort.Priority = ThreadPriority.Highest
             ' Sending goes on as if the logger had sent XON.
             comSerialPort.SetXonXoff(True)
@@ -455,10 +455,10 @@ Public Class frmMain
 
                 If newReceivedData.Contains("STOP") Then
                     ' The mode leaves BinaryDataOffload before the parameter request starts.
-                    ' Replies to the escapes sent by attempBinaryParamOffload therefore go down
+                    ' Replies to the escapes sent by attemptBinaryParamOffload therefore go down
                     ' the text path and are not appended to DATAFILE.BIN.
                     enmCurrentApplicationMode = ApplicationMode.Unknown
-                    Call attempBinaryParamOffload()
+                    Call attemptBinaryParamOffload()
                 End If
 
             Catch ex As Exception
@@ -860,7 +860,7 @@ Public Class frmMain
                 ' window.
                 strCheckIfDeviceIsAtMenu = strAllResponses.ToString.Substring(Math.Max(0, strAllResponses.Length - 500))
 
-                If strCheckIfDeviceIsAtMenu.ToString.Contains("- MAIN MENU -") And Not (strCheckIfDeviceIsAtMenu.Contains("RETURNING TO LOG") Or _
+                If strCheckIfDeviceIsAtMenu.Contains("- MAIN MENU -") And Not (strCheckIfDeviceIsAtMenu.Contains("RETURNING TO LOG") Or _
                                                                                         strCheckIfDeviceIsAtMenu.Contains("ANY KEY TO PROCEED") Or _
                                                                                         strCheckIfDeviceIsAtMenu.Contains("BRAREREX")) Then
 
@@ -909,12 +909,12 @@ Public Class frmMain
 
             ' GetUpperBound gives the last index of Lines. The line checked is the one before it,
             ' and only when there are at least three lines.
-            Dim strLineRX As Integer = frmAdvInterface.rtbRX.Lines.GetUpperBound(0)
+            Dim intLineRX As Integer = frmAdvInterface.rtbRX.Lines.GetUpperBound(0)
             Dim strRXLastLine As String = ""
 
-            If strLineRX > 1 Then
+            If intLineRX > 1 Then
 
-                strRXLastLine = frmAdvInterface.rtbRX.Lines(strLineRX - 1)
+                strRXLastLine = frmAdvInterface.rtbRX.Lines(intLineRX - 1)
 
                 ' This pattern needs two whitespace characters between time and date, unlike the
                 ' single one accepted when trimming an export.
@@ -936,7 +936,7 @@ Public Class frmMain
 
                 Else
 
-                    UltraStatusBar1.Panels.Item("pnlDeviceAwake").Text = "DataHog currently in unknown mode"
+                    UltraStatusBar1.Panels.Item("pnlDeviceAwake").Text = strUnknownMode
                     UltraStatusBar1.Panels.Item("pnlDeviceAwake").Appearance.ForeColor = Color.Blue
 
                 End If
@@ -955,10 +955,10 @@ Public Class frmMain
 
 #Region "Wake Up Logger and Display App Modes"
 
-    Private Sub attempBinaryParamOffload()
+    Private Sub attemptBinaryParamOffload()
 
         If Me.InvokeRequired Then
-            Me.Invoke(New ThreadStart(AddressOf Me.attempBinaryParamOffload), Nothing)
+            Me.Invoke(New ThreadStart(AddressOf Me.attemptBinaryParamOffload), Nothing)
         Else
 
             writeASCIIToPort(Chr(27))
@@ -1032,8 +1032,7 @@ Public Class frmMain
                 writeASCIIToPort(Chr(27))
                 frmProgressIndicator.Hide()
 
-                Dim strErrMessages As String = ""
-                strErrMessages = ex.Message
+                Dim strErrMessages As String = ex.Message
                 If Not ex.InnerException Is Nothing Then
                     strErrMessages = strErrMessages & vbCrLf & ex.InnerException.Message
                 End If
@@ -1134,9 +1133,9 @@ Public Class frmMain
         If enmCurrentApplicationMode = ApplicationMode.MainMenuMode Then
 
             Dim frmSetIdentifierForm As New frmSetIdentifier
-            Dim blnDialogResult As DialogResult = frmSetIdentifierForm.ShowDialog()
+            Dim dlgResult As DialogResult = frmSetIdentifierForm.ShowDialog()
 
-            If blnDialogResult = Windows.Forms.DialogResult.OK Then
+            If dlgResult = Windows.Forms.DialogResult.OK Then
 
                 Call disableOrEnableExtendedFunctionButtons(False)
 
@@ -1175,9 +1174,9 @@ Public Class frmMain
         If enmCurrentApplicationMode = ApplicationMode.MainMenuMode Then
 
             Dim setClockForm As New frmSetClock
-            Dim blnDialogResult As DialogResult = setClockForm.ShowDialog()
+            Dim dlgResult As DialogResult = setClockForm.ShowDialog()
 
-            If blnDialogResult = Windows.Forms.DialogResult.OK Then
+            If dlgResult = Windows.Forms.DialogResult.OK Then
 
                 Call disableOrEnableExtendedFunctionButtons(False)
 
