@@ -16,17 +16,17 @@ Public Class clsSharedFunctions
 
     Public Function cleanUpTempFiles() As Integer
         cleanUpTempFiles = 0
-        Dim cleanUpTempFilespDirInfo As IO.DirectoryInfo
+        Dim tempDirInfo As IO.DirectoryInfo
         Dim strTempDir As String = Environment.GetEnvironmentVariable("TEMP")
         If Not strTempDir.EndsWith("\") Then strTempDir = strTempDir & "\"
 
-        cleanUpTempFilespDirInfo = New IO.DirectoryInfo(strTempDir)
+        tempDirInfo = New IO.DirectoryInfo(strTempDir)
         ' Matches the prefix that tempFileName writes, so every export file this tool left in the
         ' temp directory is removed.
-        For Each cleanUpTempFilespFI As System.IO.FileInfo In cleanUpTempFilespDirInfo.GetFiles("*brarerex_temp_file_*")
+        For Each tempFile As System.IO.FileInfo In tempDirInfo.GetFiles("*brarerex_temp_file_*")
 
             Try
-                cleanUpTempFilespFI.Delete()
+                tempFile.Delete()
                 ' Only files that were actually deleted are counted; files that are locked or
                 ' refused are skipped silently.
                 cleanUpTempFiles = cleanUpTempFiles + 1
@@ -43,18 +43,17 @@ Public Class clsSharedFunctions
 
     'function to generate a random integer
     Public Function RandomNumber(ByVal MaxNumber As Integer, Optional ByVal MinNumber As Integer = 0) As Integer
-        Dim n As Random = randomGenerator
-        Dim strTempTwo As Integer
+        Dim intSwap As Integer
 
         ' Bounds passed in reverse are swapped, because Random.Next throws when min exceeds max.
         If MinNumber > MaxNumber Then
-            strTempTwo = MinNumber
+            intSwap = MinNumber
             MinNumber = MaxNumber
-            MaxNumber = strTempTwo
+            MaxNumber = intSwap
         End If
 
         ' The upper bound is exclusive, so RandomNumber(1000, 1) yields 1 to 999.
-        Return n.Next(MinNumber, MaxNumber)
+        Return randomGenerator.Next(MinNumber, MaxNumber)
     End Function
 
 End Class

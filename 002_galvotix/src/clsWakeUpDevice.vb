@@ -58,17 +58,14 @@ Public Class clsWakeUpDevice
         If wakeUpSerialComPort.ConnectedTo <> 0 Then
             wakeUpSerialComPort.SendASCIIString(Chr(27))
             System.Threading.Thread.Sleep(intGenericSleepInMilliSecs)
-        Else
         End If
         If wakeUpSerialComPort.ConnectedTo <> 0 Then
             wakeUpSerialComPort.SendASCIIString(Chr(27))
             System.Threading.Thread.Sleep(intGenericSleepInMilliSecs)
-        Else
         End If
         If wakeUpSerialComPort.ConnectedTo <> 0 Then
             wakeUpSerialComPort.SendASCIIString(Chr(27))
             System.Threading.Thread.Sleep(intGenericSleepInMilliSecs)
-        Else
         End If
 
         Do Until blnContinueLoop = False
@@ -83,7 +80,7 @@ Public Class clsWakeUpDevice
                 strTemp = strTemp.Substring(Math.Max(0, strTemp.Length - 500))
                 ' The menu counts as reached only if the log prompt, the key prompt and the banner
                 ' are all absent from that window.
-                If strTemp.ToString.Contains("- MAIN MENU -") And Not strTemp.Contains("RETURNING TO LOG") And Not strTemp.Contains("ANY KEY TO PROCEED") And Not strTemp.Contains("BRAREREX") Then
+                If strTemp.Contains("- MAIN MENU -") And Not strTemp.Contains("RETURNING TO LOG") And Not strTemp.Contains("ANY KEY TO PROCEED") And Not strTemp.Contains("BRAREREX") Then
                     'send a space to stay at the main menu
                     wakeUpSerialComPort.SendASCIIString(Chr(32))
                     RaiseEvent WokenUp()

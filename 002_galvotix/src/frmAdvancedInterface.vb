@@ -34,12 +34,11 @@ Public Class frmAdvancedInterface
     Private Sub transmitTextChanged()
 
         Dim strText As String = UltraToolbarsManager2.Toolbars.Item(0).Tools.Item(0).Text
-        Dim re As String = strText.Replace(vbLf, "").Replace(vbCr, "")
 
         If strText <> "" Then
-            DirectCast(Me.MdiParent, frmMain).writeASCIIToPort(CType(strText, String))
+            DirectCast(Me.MdiParent, frmMain).writeASCIIToPort(strText)
         ElseIf DirectCast(Me.MdiParent, frmMain).DeviceAwaitingAnyKeyPress() = True Then
-            DirectCast(Me.MdiParent, frmMain).writeASCIIToPort(CType(" ", String))
+            DirectCast(Me.MdiParent, frmMain).writeASCIIToPort(" ")
         Else
             MsgBox("Please enter a value to transmit and try again", MsgBoxStyle.Information, Application.ProductName)
         End If
@@ -78,8 +77,8 @@ Public Class frmAdvancedInterface
 
         ' The hidden toolbar text box is the send buffer: each key is appended to it, then
         ' transmitTextChanged sends and empties it. Tool 0 of toolbar 0 must stay txtTransmit.
-        Dim key As Infragistics.Win.UltraWinToolbars.TextBoxTool = CType(UltraToolbarsManager2.Toolbars.Item(0).Tools.Item(0), Infragistics.Win.UltraWinToolbars.TextBoxTool)
-        key.Text = key.Text & CStr(e.KeyChar)
+        Dim txtTransmit As Infragistics.Win.UltraWinToolbars.TextBoxTool = CType(UltraToolbarsManager2.Toolbars.Item(0).Tools.Item(0), Infragistics.Win.UltraWinToolbars.TextBoxTool)
+        txtTransmit.Text = txtTransmit.Text & CStr(e.KeyChar)
         Select Case e.KeyChar
             ' Ctrl+P is added to the buffer but not sent here; it stays in the toolbar text box
             ' and goes out together with the next key.
@@ -96,8 +95,8 @@ Public Class frmAdvancedInterface
 #Region "Text TX"
     Private Sub rtbTX_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles rtbTX.KeyPress
 
-        Dim key As Infragistics.Win.UltraWinToolbars.TextBoxTool = CType(UltraToolbarsManager2.Toolbars.Item(0).Tools.Item(0), Infragistics.Win.UltraWinToolbars.TextBoxTool)
-        key.Text = key.Text & CStr(e.KeyChar)
+        Dim txtTransmit As Infragistics.Win.UltraWinToolbars.TextBoxTool = CType(UltraToolbarsManager2.Toolbars.Item(0).Tools.Item(0), Infragistics.Win.UltraWinToolbars.TextBoxTool)
+        txtTransmit.Text = txtTransmit.Text & CStr(e.KeyChar)
 
         Select Case e.KeyChar
             Case Chr(16) 'ctrl p (do not bypass these keys)
