@@ -114,7 +114,7 @@ Public NotInheritable Class DataHogFixture
 End Class
 
 ''' <summary>
-''' The device jobs through frmMain with the DataHog stand-in, clicked as a user clicks them; then
+''' The device actions through frmMain with the DataHog stand-in, clicked as a user clicks them; then
 ''' the rules they rest on, with the quiet logger saying exactly what each rule needs.
 ''' </summary>
 Public Class DeviceTests
@@ -220,7 +220,7 @@ Public Class DeviceTests
     End Function
 #End Region
 
-#Region "Jobs"
+#Region "Device actions"
     <Fact>
     Public Sub ConnectAndWake_ShowUserModeAndEnableTheDeviceActions()
         Run(Sub(frm, user)
