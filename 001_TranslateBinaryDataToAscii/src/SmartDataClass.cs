@@ -140,8 +140,6 @@ namespace TranslateBinaryDataToAscii
             data_idx = 0;
             if (data_len < 7)
             {
-                br.Close();
-                fs.Close();
                 throw new Exception(binaryDataFilePath + " file is invalid.");
             }
 
@@ -313,13 +311,6 @@ namespace TranslateBinaryDataToAscii
                 {
                     outputData = outputData + "\r\n" + datetime_str + a_data;
                 }
-            }
-
-            br.Close();
-            fs.Close();
-            if (IsOutputByFile)
-            {
-                MyFile.Close();
             }
 
             returnValue = true;

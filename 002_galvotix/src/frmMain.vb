@@ -1008,7 +1008,8 @@ Public Class frmMain
                 ' Any input still pending is discarded before the merge reads the two temporary
                 ' files.
                 comSerialPort.ClearInputBuffer()
-                ' The reply to this escape is text, kept out of PARMFILE.BIN.
+                ' Unknown keeps the reply to this escape out of PARMFILE.BIN and lets main-menu
+                ' detection run again on later text.
                 enmCurrentApplicationMode = ApplicationMode.Unknown
                 writeASCIIToPort(Chr(27))
                 Thread.Sleep(intSlowDelaySleepInMilliSecs)
@@ -1017,8 +1018,6 @@ Public Class frmMain
                 Dim TranslateDataClass As New SmartDataClass
                 Call TranslateDataClass.Translate_Binary_Data_to_ascii(strTempDir & "DATAFILE.BIN", strTempDir & "PARMFILE.BIN", True, strFileSaveLocation)
 
-                ' Unknown lets main-menu detection run again on later text.
-                enmCurrentApplicationMode = ApplicationMode.Unknown
                 writeASCIIToPort(Chr(27))
                 frmProgressIndicator.Hide()
 
