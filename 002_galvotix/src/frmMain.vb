@@ -505,7 +505,8 @@ Public Class frmMain
                             ' A fresh buffer keeps the next reset from matching this completion
                             ' text.
                             strAllResponsesForResetData = New System.Text.StringBuilder()
-                            MsgBox("The requested memory reset is complete", vbOKOnly Or MsgBoxStyle.Information, Application.ProductName)
+                            ' The box is shown on the windows' thread; this thread waits for OK.
+                            Me.Invoke(Sub() MsgBox("The requested memory reset is complete", vbOKOnly Or MsgBoxStyle.Information, Application.ProductName))
                         End If
 
                     End If
