@@ -660,7 +660,7 @@ Public Class frmMain
         ' InvokeRequired required compares the thread ID of the
         ' calling thread to the thread ID of the creating thread.
         ' If these threads are different, it returns true.
-        If Me.frmAdvInterface.InvokeRequired Then
+        If Me.InvokeRequired Then
             ' The call is re-entered on the UI thread with the same text.
             Dim d As New SetTextCallback(AddressOf Set_textBoxOutText)
             Invoke(d, New Object() {[text]})
