@@ -109,4 +109,16 @@ Public Class frmAdvancedInterface
     End Sub
 #End Region
 
+#Region "Esc key"
+    ''' <summary>
+    ''' Under Mono the Esc key reaches KeyPress only when the X input method opened as the program
+    ''' started, which now and then it does not; so Esc is handed to the pane's KeyPress here, once.
+    ''' </summary>
+    Private Sub rtb_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles rtbRX.KeyDown, rtbTX.KeyDown
+        If e.KeyCode <> Keys.Escape Then Return
+        e.SuppressKeyPress = True
+        If sender Is rtbRX Then rtbRX_KeyPress(sender, New KeyPressEventArgs(Chr(27))) Else rtbTX_KeyPress(sender, New KeyPressEventArgs(Chr(27)))
+    End Sub
+#End Region
+
 End Class
