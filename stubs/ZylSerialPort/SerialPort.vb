@@ -215,6 +215,9 @@ Namespace ZylSerialPort
             newPort.ReadTimeout = If(Delay > 0, Delay, 100)
             newPort.Encoding = encLatin1
             newPort.Open()
+            ' A serial port opens with its buffers empty; a pseudo-terminal still holds what an
+            ' earlier opening left unread, and that is dropped here.
+            newPort.DiscardInBuffer()
 
             SyncLock accessLock
                 comPort = newPort
