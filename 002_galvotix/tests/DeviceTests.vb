@@ -237,11 +237,14 @@ Public Class DeviceTests
     <Fact>
     Public Sub LoggingMode_IsShownFromTheLoggersText()
         Run(Sub(frm, user)
-            ' Left by a disconnect, the logger is logging when the program connects again.
+            ' Left by a disconnect, the logger is logging when the program connects again (what
+            ' waited for the window during the disconnect lands before the mark).
             Disconnect(frm)
+            WaitFor(Function() False, 1)
             Connect(frm)
+            Dim intMark As Integer = Received(frm).Length
             Assert.True(WaitFor(Function() Status(frm) = LoggingMode))
-            Assert.NotEmpty(LogLines(Received(frm)))
+            Assert.NotEmpty(LogLines(Received(frm, intMark)))
             Assert.All(ActionsEnabled(frm), Sub(e) Assert.False(e))
             Assert.True(Tool(frm, WakeUp).Enabled)
         End Sub)
